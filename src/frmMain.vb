@@ -236,7 +236,7 @@ Partial Public Class frmMain
         'Χρήση Method της Datmaqhtes για Εύρεση βάσει της παραπάνω εισαγωγής.
         pointer = CInt(DatMaqhtes.RsFind(New Object() {"ΕΠΩΝΥΜΟ", FindName}))
 
-        If pointer > 0 Then
+        If pointer > -1 Then
             LstNames.SelectedIndex = pointer
         Else
             MsgBox("Δεν βρέθηκε")
