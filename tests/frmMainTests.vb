@@ -5,7 +5,8 @@ Public Class frmMainTests
 
     Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private frm As New frmMain
-    'What the last answered dialog showed: its caption, "|", and a message box's text.
+    'What the last answered dialog showed: its caption, "|", and a message box's text (Mono's MessageBox
+    'draws it itself, from its field msgbox_text).
     Private Shown As String
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     Private ReadOnly Answered As New HashSet(Of Form)
@@ -144,16 +145,17 @@ Public Class frmMainTests
     <Fact>
     Public Sub Find_SelectsTheFirstSurnameStartingWithTheText_IgnoringCaseAndTonos()
         Start()
+        Dim Typed = Function(Text As String) New Action(Of Form)(Sub(d) Controls(d).OfType(Of TextBox)().First().Text = Text)
         frm.LstNames.SelectedIndex = 2
-        Answer("OK", Sub(d) Controls(d).OfType(Of TextBox)().First().Text = "αλέ")
+        Answer("OK", Typed("αλέ"))
         frm.btnFind.PerformClick()
         Assert.Equal(0, frm.LstNames.SelectedIndex)
 
-        Answer("OK", Sub(d) Controls(d).OfType(Of TextBox)().First().Text = "παπαδοπουλοσ")
+        Answer("OK", Typed("παπαδοπουλοσ"))
         frm.btnFind.PerformClick()
         Assert.Equal(1, frm.LstNames.SelectedIndex)
 
-        Answer("OK", Sub(d) Controls(d).OfType(Of TextBox)().First().Text = "ΖΑ")
+        Answer("OK", Typed("ΖΑ"))
         Answer("OK")
         frm.btnFind.PerformClick()
         Assert.EndsWith("|Δεν βρέθηκε", Shown)
