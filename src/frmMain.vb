@@ -141,7 +141,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim Position As Object
+        Dim Position As Integer
         Position = LstNames.SelectedIndex
 
         If Position < 0 Then
