@@ -154,13 +154,13 @@ Partial Public Class frmMain
 
         Try
             'Παίρνει τιμές από την τρέχουσα επιλεγμένη εγγραφή (του ΜΑΘΗΤΗ που επιλέχθηκε από το LstNames)
-            Dim NewRow As DataRowView = DatMaqhtes.RsGetRow(LstNames.SelectedIndex)
+            Dim EditRow As DataRowView = DatMaqhtes.RsGetRow(LstNames.SelectedIndex)
 
             ' GetDBValue turns NULL into an empty string for the form, and SetDBValue turns an
             ' empty string back into NULL, so a blank field stays NULL after editing.
-            frmEditName.Epwnymo = GetDBValue(NewRow.Item("ΕΠΩΝΥΜΟ"))
-            frmEditName.Onoma = GetDBValue(NewRow.Item("ΟΝΟΜΑ"))
-            frmEditName.EtosGennisis = GetDBValue(NewRow.Item("ΕΤΟΣ_ΓΕΝΝΗΣΗΣ"))
+            frmEditName.Epwnymo = GetDBValue(EditRow.Item("ΕΠΩΝΥΜΟ"))
+            frmEditName.Onoma = GetDBValue(EditRow.Item("ΟΝΟΜΑ"))
+            frmEditName.EtosGennisis = GetDBValue(EditRow.Item("ΕΤΟΣ_ΓΕΝΝΗΣΗΣ"))
 
             'Αποστολή State στη Form για καθορισμό Mode (AddNew ή Edit)
             frmEditName.EditMode = frmAddNewEdit.EditModeEnum.Edit
@@ -171,11 +171,11 @@ Partial Public Class frmMain
             'Αν DialogResult = OK τότε
             If frmEditName.DialogResult = DialogResult.OK Then
                 'Διόρθωση της τρέχουσας εγγραφής με τις τιμές της Form
-                NewRow.BeginEdit()
-                NewRow.Item("ΕΠΩΝΥΜΟ") = SetDBValue(frmEditName.Epwnymo)
-                NewRow.Item("ΟΝΟΜΑ") = SetDBValue(frmEditName.Onoma)
-                NewRow.Item("ΕΤΟΣ_ΓΕΝΝΗΣΗΣ") = SetDBValue(frmEditName.EtosGennisis)
-                NewRow.EndEdit()
+                EditRow.BeginEdit()
+                EditRow.Item("ΕΠΩΝΥΜΟ") = SetDBValue(frmEditName.Epwnymo)
+                EditRow.Item("ΟΝΟΜΑ") = SetDBValue(frmEditName.Onoma)
+                EditRow.Item("ΕΤΟΣ_ΓΕΝΝΗΣΗΣ") = SetDBValue(frmEditName.EtosGennisis)
+                EditRow.EndEdit()
 
                 'Αποθήκευση στη Βάση
                 DatMaqhtes.RsUpdate(False)
