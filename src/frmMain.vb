@@ -234,7 +234,7 @@ Partial Public Class frmMain
         If FindName.Length <= 0 Then Exit Sub
 
         'Χρήση Method της Datmaqhtes για Εύρεση βάσει της παραπάνω εισαγωγής.
-        pointer = CInt(DatMaqhtes.RsFind(New Object() {"ΕΠΩΝΥΜΟ", FindName}))
+        pointer = DatMaqhtes.RsFind(New Object() {"ΕΠΩΝΥΜΟ", FindName})
 
         If pointer > -1 Then
             LstNames.SelectedIndex = pointer
