@@ -49,7 +49,7 @@ Public Class frmAddNewEdit
 
 #End Region
 
-    Private Sub frmAddNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAddNewEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' EditMode must be set before the form is shown. In AddNew mode, any values set through
         ' the properties beforehand are wiped here. Left unset, EditMode is 0, so nothing is
         ' cleared.

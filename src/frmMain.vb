@@ -28,7 +28,7 @@ Partial Public Class frmMain
 
 #Region " Form Events "
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The handler is attached before Open so that errors raised while opening reach the
         ' message box. It is removed again in OnClosing.
         AddHandler DatMaqhtes.OnDataError, AddressOf Me.DatMaqhtes_OnError
